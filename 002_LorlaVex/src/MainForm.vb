@@ -825,7 +825,10 @@ Public Class MainForm
                 ' The setter passes the limit back to the OS, which is the memory-trimming step
                 ' _TimeCount exists for.
                 Dim p As Process = Process.GetCurrentProcess
-                p.MaxWorkingSet = p.MaxWorkingSet
+                Try
+                    p.MaxWorkingSet = p.MaxWorkingSet
+                Catch ex As Exception
+                End Try
                 _TimeCount = 0
             End If
 

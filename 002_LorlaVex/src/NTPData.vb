@@ -198,16 +198,16 @@ Public Class NTPData
             ' subtracted: the 32 bits stay the same and read back as the unsigned NTP seconds.
             TimestampI = DateDiff(DateInterval.Second, CDate("1900-1-1"), Today) - (2 ^ 32)
             If _TimeZone = 0 Then
-                TimestampI = TimestampI + (timeGetTime + MSTime) / 1000
+                TimestampI = TimestampI + (timeGetTime + MSTime) \ 1000
             Else
                 If _TimeZone > 0 Then
                     ' Timer counts seconds since local midnight; before the zone's offset hour the
                     ' UTC date is still yesterday, so a day is taken off.
-                    If Timer < 3600 * _TimeZone Then
+                    If DateAndTime.Timer < 3600 * _TimeZone Then
                         TimestampI = TimestampI - 86400
                     End If
                 Else
-                    If Timer > 3600 * Math.Abs(_TimeZone) And Math.Abs(_TimeZone) <> 1 Then
+                    If DateAndTime.Timer > 3600 * Math.Abs(_TimeZone) And Math.Abs(_TimeZone) <> 1 Then
                         TimestampI = TimestampI + 86400
                     End If
                 End If
@@ -218,7 +218,7 @@ Public Class NTPData
             Reverse(SendNTPData.TransmitTimestampI, TimestampI)
 
             'Initilaize TransmitTimestampD
-            TmpYMD = (timeGetTime + MSTime) Mod 1000 * (2 ^ 32 / 1000)
+            TmpYMD = ((timeGetTime + MSTime) Mod 1000) * (2 ^ 32 / 1000)
             ' Values above Int32 max are shifted down by 2^32 so CInt keeps the same 32 bits
             ' instead of overflowing.
             If TmpYMD > (2 ^ 31) - 1 Then
@@ -292,11 +292,11 @@ Public Class NTPData
         'define LoclRecvTime
         LoclRecvTime = DateDiff(DateInterval.Second, CDate("1900-1-1"), Today) - 3600 * _TimeZone + (timeGetTime + MSTime) / 1000
         If _TimeZone > 0 Then
-            If Timer < 3600 * _TimeZone Then
+            If DateAndTime.Timer < 3600 * _TimeZone Then
                 LoclRecvTime = LoclRecvTime - 86400
             End If
         ElseIf _TimeZone < 0 Then
-            If Timer > 3600 * Math.Abs(_TimeZone) And _TimeZone <> 0 And Math.Abs(_TimeZone) <> 1 Then
+            If DateAndTime.Timer > 3600 * Math.Abs(_TimeZone) And _TimeZone <> 0 And Math.Abs(_TimeZone) <> 1 Then
                 LoclRecvTime = LoclRecvTime + 86400
             End If
         ElseIf _TimeZone = 0 Then
@@ -384,7 +384,7 @@ Public Class NTPData
             ' ms".
             _LocalClockOffset = -DltTime
             Debug.WriteLine(_LocalClockOffset)
-            RaiseEvent SetLocalClockOffset(Format(CType(_LocalClockOffset * 1000, Single).ToString, "###0.0").ToString + " ms")
+            RaiseEvent SetLocalClockOffset(Format(CType(_LocalClockOffset * 1000, Single), "###0.0").ToString + " ms")
             If _UpdateLocalTime Then
                 CalLocalTime()
             End If

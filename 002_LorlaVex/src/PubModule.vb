@@ -527,6 +527,107 @@ Public Module PubModule
         End Try
     End Sub
 
+    ''' <summary>
+    ''' EndEvent of each server that SelectOptimalServer asks. After the last one, the answering
+    ''' server with the smallest absolute offset becomes the best and is synced against.
+    ''' </summary>
+    Private Sub EndJiaoShi()
+        Try
+            If _count = 1 Or ArrHostName Is Nothing Then ArrHostName = New ArrayList
+            If NTPDataOptimal.BResult Then
+                Dim answer As New struc_Optimal
+                answer.IP = NTPDataOptimal.HostName
+                answer.Name = g_sntpdataServer(_count - 1).name
+                answer.TimeOffset = NTPDataOptimal.LocalClockOffset
+                ArrHostName.Add(answer)
+            End If
+            If _count >= JiaoShiCount Then
+                If ArrHostName.Count = 0 Then
+                    UpdateMainForm("网络通信出错", "", "")
+                Else
+                    Dim best As struc_Optimal = ArrHostName(0)
+                    For Each answer As struc_Optimal In ArrHostName
+                        If Math.Abs(answer.TimeOffset) < Math.Abs(best.TimeOffset) Then best = answer
+                    Next
+                    g_OptimalName = best.Name
+                    g_OptimalIP = best.IP
+                    StartJiaoShi(g_OptimalIP)
+                End If
+            End If
+        Catch ex As Exception
+            WriteDebugLog(ex)
+        Finally
+            OptimalEvent.Set()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' One sync against HostIP; its status, host and offset reach the window at its end.
+    ''' </summary>
+    Private Sub StartJiaoShi(ByVal HostIP As String)
+        Dim result As String = "", offset As String = ""
+        Dim ntp As New NTPData(True)
+        ntp.HostName = HostIP
+        AddHandler ntp.SetResultText, Sub(value As String) result = value
+        AddHandler ntp.SetHostName, Sub(value As String) _HostName = value
+        AddHandler ntp.SetLocalClockOffset, Sub(value As String) offset = value
+        AddHandler ntp.EndEvent, Sub() UpdateMainForm(result, _HostName, offset)
+        ntp.SendNTPPacket()
+    End Sub
+
+    Private Sub UpdateMainForm(ByVal result As String, ByVal hostname As String, ByVal timeoffset As String)
+        If g_MainForm IsNot Nothing AndAlso g_MainForm.IsHandleCreated Then
+            g_MainForm.Invoke(New MainForm.delUpdateComplete(AddressOf g_MainForm.UpdateComplete), result, hostname, timeoffset)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' One automatic sync: through the best server when g_IsOptimal is set, else the default one.
+    ''' </summary>
+    Private Sub AutoJiaoShi()
+        If g_IsOptimal Then
+            Dim selectOptimal As New g_delSelectOptimalServer(AddressOf SelectOptimalServer)
+            selectOptimal.BeginInvoke(Nothing, Nothing)
+        Else
+            StartJiaoShi(g_DefaulServerIP)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 手动设置校时间隔: one sync every g_AutoHanderInteval seconds.
+    ''' </summary>
+    Public Sub timertick_Handle(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs)
+        If Not g_InitAuto Then Exit Sub
+        _AutoCount = _AutoCount + 1
+        If _AutoCount >= g_AutoHanderInteval Then
+            _AutoCount = 0
+            AutoJiaoShi()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 每天一次定时校时: one sync when the clock reads the chosen time of day.
+    ''' </summary>
+    Public Sub timertick_ByDay(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs)
+        If Not g_InitAuto Then Exit Sub
+        Dim now As Date = Date.Now
+        If now.Hour = g_AutoByDayTimeHour And now.Minute = g_AutoByDayTimeMinute And now.Second = g_AutoByDayTimeSecond Then
+            AutoJiaoShi()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 自动设置校时间隔: the program's own interval, one sync an hour.
+    ''' </summary>
+    Public Sub timertick_Auto(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs)
+        If Not g_InitAuto Then Exit Sub
+        _AutoCount = _AutoCount + 1
+        If _AutoCount >= 3600 Then
+            _AutoCount = 0
+            AutoJiaoShi()
+        End If
+    End Sub
+
     Private Structure struc_Optimal
         Dim IP As String  'struc_Optimal结构体变量, IP 表示ip地址, Name 表示服务名称 ，TimeOffset 表示time_diff.
         Dim Name As String

@@ -17,10 +17,10 @@ Public Class SetConfig
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        If MyDPI() > 96 And MyDPI() < 144 Then
+        If MyDPI > 96 And MyDPI < 144 Then
             ' The factor is about DPI/96, rounded to two places. At 120 DPI it is 1.25, so a 9 pt
             ' font becomes 7.2 pt, which is 12 px, the same as 9 pt at 96 DPI.
-            Dim ttmp As Decimal = Math.Round(((MyDPI() - 96) * 0.0104166 + 1), 2)
+            Dim ttmp As Decimal = Math.Round(((MyDPI - 96) * 0.0104166 + 1), 2)
             SetFontSize(Me, ttmp)
             ' SetFontSize changes only the form's direct children, and descendants with an
             ' inherited font follow them. The TabPage4 labels and rbHander set their own fonts, so
@@ -32,7 +32,7 @@ Public Class SetConfig
             ' factor is under 1, so fonts grow.
             If Not OSNum.Contains("XP") Then
             Else
-                Dim ttmp As Decimal = Math.Round(((MyDPI() - 96) * 0.0104166 + 1), 2)
+                Dim ttmp As Decimal = Math.Round(((MyDPI - 96) * 0.0104166 + 1), 2)
                 SetFontSize(Me, ttmp)
                 SetFontSizeSub(Me.TabPage4, ttmp)
                 rbHander.Font = New System.Drawing.Font(rbHander.Font.FontFamily, rbHander.Font.Size / (Convert.ToSingle(ttmp)))
