@@ -181,7 +181,7 @@ Public Class SntpServer
 
 
         nSecondsD = CULng((dateTime - Epoch).Ticks)
-        nSeconds = nSecondsD / TicksPerSecond
+        nSeconds = nSecondsD \ TicksPerSecond
 
         ' Example: a remainder of 5,000,000 ticks (0.5 s) gives 5,000,000 × 2^32 / 10^7 =
         ' 2,147,483,648 = &H80000000.

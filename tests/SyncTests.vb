@@ -1,0 +1,181 @@
+Public Class SyncTests
+    Implements IDisposable
+
+    Public Sub New()
+        Launch()
+        g_IsAuto = False
+        g_IsOptimal = False
+        g_DefaulServerIP = "127.0.0.1"
+        Ui(Sub()
+               g_MainForm.pJiaoShi.SetBtnEnable = True
+               g_MainForm.pJiaoShi.Result = ""
+               g_MainForm.pJiaoShi.Hostname = ""
+               g_MainForm.pJiaoShi.Timeoffset = ""
+           End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        g_InitAuto = False
+        g_IsAuto = False
+        g_IsOptimal = False
+        g_AutoHanderInteval = 60
+        RemoveHandler g_Timer.Elapsed, AddressOf timertick_Handle
+        RemoveHandler g_Timer.Elapsed, AddressOf timertick_ByDay
+        g_DefaulServerIP = "time.nist.gov"
+        InitData()
+    End Sub
+
+    Private Function Shown(ByVal label As String) As String
+        Return TextOf(g_MainForm.pJiaoShi, label)
+    End Function
+
+    Private Function SyncButtonEnabled() As Boolean
+        Return Ui(Function() Find(g_MainForm.pJiaoShi, "picStartNtp").Enabled)
+    End Function
+
+    ''' <summary>
+    ''' Presses the sync button and waits until it comes back.
+    ''' </summary>
+    Private Sub SyncByHand()
+        Click(Find(g_MainForm.pJiaoShi, "picStartNtp"))
+        WaitFor(AddressOf SyncButtonEnabled, 20)
+    End Sub
+
+    Private Function Server(ByVal name As String, ByVal ip As String) As str_SntpData
+        Return New str_SntpData With {.name = name, .IP = ip}
+    End Function
+
+    <Fact>
+    Public Sub ManualSyncShowsTheOffsetAndMovesTheClock()
+        Using peer As New NtpPeer(5.25)
+            Try
+                SyncByHand()
+                Assert.Equal("127.0.0.1", Shown("lblSntpServer"))
+                Assert.Equal("收到返回信息包", Shown("lblResult"))
+                Assert.Matches("^-52[45]\d\.\d ms$", Shown("lblTimeOffset"))
+                Dim ahead As Double = (Date.Parse(TextOf(g_MainForm, "lblTime")) - Date.Now).TotalSeconds
+                Assert.InRange(ahead, 4, 7)
+            Finally
+                peer.Offset = 0
+                SyncByHand()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ManualSyncWithNoServerReportsAReceiveError()
+        SyncByHand()
+        Assert.Equal("接收数据出错", Shown("lblResult"))
+    End Sub
+
+    <Fact>
+    Public Sub AutomaticSyncByIntervalFromTheSettingsDialog()
+        Using peer As New NtpPeer(0)
+            Dim dialog As SetConfig = Open(Of SetConfig)()
+            Ui(Sub()
+                   dialog.cbAuto.Checked = True
+                   dialog.rbHander.Checked = True
+                   dialog.txtHour.Text = "0"
+                   dialog.txtMinute.Text = "1"
+                   dialog.txtSecond.Text = "0"
+                   dialog.btnOK.PerformClick()
+               End Sub)
+            Assert.True(g_InitAuto)
+            Assert.Equal(60, g_AutoHanderInteval)
+            g_AutoHanderInteval = 2
+            WaitFor(Function() Shown("lblSntpServer") = "127.0.0.1" AndAlso Shown("lblTimeOffset").EndsWith(" ms"))
+            Assert.Equal("收到返回信息包", Shown("lblResult"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SettingsRefuseAnIntervalUnderAMinuteOrNotInDigits()
+        For Each refused As String() In {({"0", "0", "59", "校时间隔不能小于1分钟"}), ({"0", "1", "x", "校时间隔只能输入数字！"})}
+            Dim dialog As SetConfig = Open(Of SetConfig)()
+            Ui(Sub()
+                   dialog.cbAuto.Checked = True
+                   dialog.rbHander.Checked = True
+                   dialog.txtHour.Text = refused(0)
+                   dialog.txtMinute.Text = refused(1)
+                   dialog.txtSecond.Text = refused(2)
+               End Sub)
+            Assert.Contains(refused(3), CloseDialog("MessageBoxForm", Sub() dialog.btnOK.PerformClick()))
+            ' OK clears g_IsAuto once the message box has closed.
+            WaitFor(Function() Not g_IsAuto)
+            Assert.False(g_InitAuto)
+            Ui(Sub() dialog.Close())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DailySyncFiresOnlyAtItsSecond()
+        Using peer As New NtpPeer(0)
+            Dim at As Date = Date.Now.AddSeconds(2)
+            g_AutoByDayTimeHour = at.Hour
+            g_AutoByDayTimeMinute = at.Minute
+            g_AutoByDayTimeSecond = at.Second
+            g_AutoType = 1
+            StartAuto()
+            Threading.Thread.Sleep(4500)
+            Assert.Equal(1, peer.Requests)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BestServerSelectionSyncsAgainstTheAnsweringServer()
+        Using peer As New NtpPeer(0)
+            g_sntpdataServer = {Server("静默", "127.0.0.2"), Server("本机", "127.0.0.1")}
+            g_IsOptimal = True
+            g_OptimalIP = ""
+            SyncByHand()
+            Assert.Equal("127.0.0.1", g_OptimalIP)
+            Assert.Equal("本机", g_OptimalName)
+            Assert.Equal("127.0.0.1", Shown("lblSntpServer"))
+            Assert.Equal(2, peer.Requests)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BestServerSelectionWithNoAnswerReportsANetworkError()
+        g_sntpdataServer = {Server("静默", "127.0.0.2"), Server("无声", "127.0.0.3")}
+        g_IsOptimal = True
+        SyncByHand()
+        Assert.Equal("网络通信出错", Shown("lblResult"))
+    End Sub
+
+    <Fact>
+    Public Sub SntpServerAnswersVersion3RequestsOnly()
+        g_IsRunServer = True
+        Dim server As New SntpServer
+        server.start()
+        Try
+            Using client As New Net.Sockets.UdpClient
+                client.Client.ReceiveTimeout = 2000
+                client.Connect("127.0.0.1", 123)
+                Dim from As Net.IPEndPoint = Nothing
+                Dim request(47) As Byte
+                request(0) = 27
+                client.Send(request, request.Length)
+                Dim reply As Byte() = client.Receive(from)
+                Assert.Equal(220, CInt(reply(0)))
+                Assert.Equal("INIT", System.Text.Encoding.ASCII.GetString(reply, 12, 4))
+
+                g_status = status.normal
+                Dim ended As New Threading.ManualResetEvent(False)
+                Dim ntp As New NTPData(False)
+                ntp.HostName = "127.0.0.1"
+                AddHandler ntp.EndEvent, Sub() ended.Set()
+                ntp.SendNTPPacket()
+                Assert.True(ended.WaitOne(10000))
+                Assert.True(ntp.BResult)
+                Assert.InRange(ntp.LocalClockOffset, -0.1, 0.1)
+
+                request(0) = 35
+                client.Send(request, request.Length)
+                Assert.Throws(Of Net.Sockets.SocketException)(Function() client.Receive(from))
+            End Using
+        Finally
+            server.CloseServerCommunication()
+        End Try
+    End Sub
+End Class
