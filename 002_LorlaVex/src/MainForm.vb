@@ -791,10 +791,11 @@ Public Class MainForm
             Exit Sub
         End If
 
-        ' The form was hidden when minimized, so it must be shown before its state is set back.
-        If Me.WindowState <> FormWindowState.Normal Then
-            Me.Show()
+        ' The form was hidden when minimized, and a hidden form may read as Normal. Its state is set
+        ' back before it is shown, as a form shown while minimized is hidden again by MainForm_Resize.
+        If Me.WindowState <> FormWindowState.Normal Or Not Me.Visible Then
             Me.WindowState = FormWindowState.Normal
+            Me.Show()
         End If
         Me.Activate()
     End Sub
@@ -869,13 +870,13 @@ Public Class MainForm
                     _remind.Add(_str, g_Remind)
                 End If
 
-                ' The next reminder is looked up from one second past now.
-                InitRemind(Date.Now.AddSeconds(1))
                 Dim rm As New showbwtx(AddressOf ShowRemindtip)
                 ' The tip window is created through Control.Invoke so that it belongs to the UI
                 ' thread and its message loop. A form shown straight from this pool thread would
                 ' have no loop to keep it running.
                 Me.Invoke(rm, New Object() {g_Remind.RemindContent, g_Remind.RemindDatetime})
+                ' The next reminder is looked up from one second past now.
+                InitRemind(Date.Now.AddSeconds(1))
             Else
                 ' Outside a reminder, the normal icon is set again on every tick.
                 If Not _Reminding Then _NotifyIcon.Icon = GetICONResources("LorlaVex")
@@ -905,9 +906,9 @@ Public Class MainForm
             Exit Sub
         End If
 
-        If Me.WindowState <> FormWindowState.Normal Then
-            Me.Show()
+        If Me.WindowState <> FormWindowState.Normal Or Not Me.Visible Then
             Me.WindowState = FormWindowState.Normal
+            Me.Show()
         End If
     End Sub
 
