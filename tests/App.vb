@@ -19,6 +19,12 @@ Public Module App
         SyncLock StartLock
             If g_MainForm IsNot Nothing Then Return
             IO.Directory.CreateDirectory(Folder)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                 Try
+                                                                     IO.Directory.Delete(Folder, True)
+                                                                 Catch ex As Exception
+                                                                 End Try
+                                                             End Sub
             g_ResourcesPath = Folder
             CreateDatabase()
             ' The test runner ends this thread at its exit; Start.main's Catch then logs and throws.

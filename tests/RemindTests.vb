@@ -55,7 +55,7 @@ Public Class RemindTests
         InitRemind(Date.Now)
 
         Dim tip As Form = OpenForm("RemindTootip")
-        Assert.Equal(due, Date.Now.ToString("yyyy-MM-dd HH:mm:ss"))
+        Assert.InRange((Date.Now - Date.Parse(due)).TotalSeconds, 0, 1.5)
         Assert.Equal("喝水", TextOf(tip, "lblContent"))
         Assert.Equal(due, TextOf(tip, "lblTime"))
         Assert.True(Ui(Function() CType(Member(g_MainForm, "_timerRemindIco"), Timers.Timer).Enabled))

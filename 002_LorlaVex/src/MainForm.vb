@@ -12,6 +12,7 @@ Public Class MainForm
 #End Region
 
     Private Declare Function SetParent Lib "user32" Alias "SetParent" (ByVal hWndChild As Integer, ByVal hWndNewParent As Integer) As Integer
+    ' Plain C strings, so that Nothing passes as a null pointer; Mono cannot pass Nothing by reference.
     Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpClassName As String, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpWindowName As String) As Integer
 
     Private _NotifyIcon As NotifyIcon '创建托盘实例
