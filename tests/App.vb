@@ -19,12 +19,6 @@ Public Module App
         SyncLock StartLock
             If g_MainForm IsNot Nothing Then Return
             IO.Directory.CreateDirectory(Folder)
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
-                                                                 Try
-                                                                     IO.Directory.Delete(Folder, True)
-                                                                 Catch ex As Exception
-                                                                 End Try
-                                                             End Sub
             g_ResourcesPath = Folder
             CreateDatabase()
             ' The test runner ends this thread at its exit; Start.main's Catch then logs and throws.
@@ -40,6 +34,9 @@ Public Module App
             WaitFor(Function() g_MainForm IsNot Nothing AndAlso g_MainForm.IsHandleCreated AndAlso g_MainForm.Visible, 60)
             FirstConfig = IO.File.ReadAllText(Folder & "/Config.xml")
             Started = Date.Now
+            ' Under Xvfb the first map of the window reports its designer size late; a height set
+            ' before that report is overwritten.
+            Threading.Thread.Sleep(1000)
         End SyncLock
     End Sub
 
