@@ -73,13 +73,10 @@ Public Module App
     End Sub
 
     ''' <summary>
-    ''' A field or property by name, public or not.
+    ''' A private field by name.
     ''' </summary>
     Public Function Member(ByVal obj As Object, ByVal name As String) As Object
-        Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
-        Dim field As FieldInfo = obj.GetType.GetField(name, Flags)
-        If field IsNot Nothing Then Return field.GetValue(obj)
-        Return obj.GetType.GetProperty(name, Flags).GetValue(obj, Nothing)
+        Return obj.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(obj)
     End Function
 
     Public Function Find(ByVal parent As Control, ByVal name As String) As Control
