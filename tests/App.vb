@@ -9,7 +9,7 @@ Imports System.Reflection
 Public Module App
     Public ReadOnly Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "LorlaVexTests" & Process.GetCurrentProcess.Id)
     ''' <summary>
-    ''' Config.xml as the first start wrote it.
+    ''' Config.xml as the first start left it.
     ''' </summary>
     Public FirstConfig As String
     Public Started As Date
@@ -20,6 +20,8 @@ Public Module App
             If g_MainForm IsNot Nothing Then Return
             IO.Directory.CreateDirectory(Folder)
             g_ResourcesPath = Folder
+            ' An automatic sync by interval saved by an earlier run; the other keys get defaults.
+            IO.File.WriteAllText(Folder & "/Config.xml", "<Xml><Config ID=""IsAuto"" Value=""True"" /><Config ID=""AutoHanderInteval"" Value=""3600"" /></Xml>")
             CreateDatabase()
             ' The test runner ends this thread at its exit; Start.main's Catch then logs and throws.
             Dim ui As New Threading.Thread(Sub()
@@ -78,6 +80,10 @@ Public Module App
     Public Function Member(ByVal obj As Object, ByVal name As String) As Object
         Return obj.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(obj)
     End Function
+
+    Public Sub SetMember(ByVal obj As Object, ByVal name As String, ByVal value As Object)
+        obj.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(obj, value)
+    End Sub
 
     Public Function Find(ByVal parent As Control, ByVal name As String) As Control
         Return parent.Controls.Find(name, True)(0)

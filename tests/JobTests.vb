@@ -63,7 +63,9 @@ Public Class JobTests
                End Sub)
             Assert.Contains("本机 127.0.0.1", items())
             Assert.Equal(1, Rows("SELECT * FROM t_ntp WHERE ntp_hostame = '本机' AND ntp_IP = '127.0.0.1';"))
-            Assert.Contains("此服务名和IP地址已存在", CloseDialog("MessageBoxForm", Sub() dialog.btnAdd.PerformClick()))
+            Dim duplicate As String = CloseDialog("MessageBoxForm", Sub() dialog.btnAdd.PerformClick())
+            Assert.StartsWith(g_Title & "|", duplicate)
+            Assert.Contains("此服务名和IP地址已存在", duplicate)
 
             Ui(Sub()
                    dialog.ListBox.SelectedItem = "本机 127.0.0.1"
@@ -123,11 +125,16 @@ Public Class JobTests
 
     <Fact>
     Public Sub TrayMenuMinimizesRestoresAndOpensTheSettings()
+        ' The menu is opened before each click, as a user does.
+        Dim menuOpens As Action = Sub() GetType(ToolStripDropDown).GetMethod("OnOpening", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g_MainForm.ContextMenuStrip1, {New ComponentModel.CancelEventArgs})
         For Each time As Integer In {1, 2}
+            Ui(menuOpens)
             Ui(Sub() g_MainForm.tsmiMin.PerformClick())
             Assert.False(Ui(Function() g_MainForm.Visible))
             ' Under Xvfb the window needs a moment to be unmapped before it can be shown again.
             Threading.Thread.Sleep(500)
+            Ui(menuOpens)
+            Assert.True(Ui(Function() g_MainForm.tsmiNomarl.Enabled))
             Ui(Sub() g_MainForm.tsmiNomarl.PerformClick())
             Assert.True(Ui(Function() g_MainForm.Visible))
         Next

@@ -1,14 +1,17 @@
 ''' <summary>
-''' A small NTP peer on 127.0.0.1:123 whose clock runs Offset seconds ahead of this machine's.
+''' A small NTP peer on port 123 of a loopback address whose clock runs Offset seconds ahead of
+''' this machine's and that holds each reply Delay seconds. Its reference id is PEER.
 ''' </summary>
 Public Class NtpPeer
     Implements IDisposable
-    Private ReadOnly _socket As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Loopback, 123))
+    Private ReadOnly _socket As Net.Sockets.UdpClient
     Public Offset As Double
+    Public Delay As Double
     Public Requests As Integer
 
-    Public Sub New(ByVal offset As Double)
+    Public Sub New(ByVal offset As Double, Optional ByVal address As String = "127.0.0.1")
         Me.Offset = offset
+        _socket = New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse(address), 123))
         Dim serve As New Threading.Thread(AddressOf Answer)
         serve.IsBackground = True
         serve.Start()
@@ -22,10 +25,11 @@ Public Class NtpPeer
                 Dim reply(47) As Byte
                 reply(0) = 28
                 reply(1) = 2
+                Text.Encoding.ASCII.GetBytes("PEER").CopyTo(reply, 12)
                 Array.Copy(request, 40, reply, 24, 8)
-                Dim stamp As Byte() = Timestamp(Date.UtcNow.AddSeconds(Offset))
-                Array.Copy(stamp, 0, reply, 32, 8)
-                Array.Copy(stamp, 0, reply, 40, 8)
+                Timestamp(Date.UtcNow.AddSeconds(Offset)).CopyTo(reply, 32)
+                Threading.Thread.Sleep(TimeSpan.FromSeconds(Delay))
+                Timestamp(Date.UtcNow.AddSeconds(Offset)).CopyTo(reply, 40)
                 _socket.Send(reply, reply.Length, client)
                 Threading.Interlocked.Increment(Requests)
             Loop

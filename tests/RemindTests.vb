@@ -11,7 +11,7 @@ Public Class RemindTests
     <Fact>
     Public Sub ReminderDialogAddsListsAndDeletesNotes()
         Dim dialog As Remind = Open(Of Remind)()
-        Dim at As Date = Date.Now.AddHours(1)
+        Dim at As Date = Date.Now.AddSeconds(4)
         Ui(Sub()
                dialog.txtRemindContent.Text = "开会"
                dialog.dtpRemindTime.Value = at
@@ -32,6 +32,16 @@ Public Class RemindTests
         Assert.Equal({time & "|喝水|图标闪烁"}, Listed(dialog))
         Assert.Equal(0, Rows("SELECT * FROM t_remind WHERE remind_desc = '开会';"))
         Ui(Sub() dialog.Close())
+
+        ' The note left is the one due; once it is deleted too, none fires.
+        dialog = Open(Of Remind)()
+        Ui(Sub()
+               dialog.lvRemindlist.Items(0).Checked = True
+               dialog.btnDel.PerformClick()
+               dialog.Close()
+           End Sub)
+        WaitFor(Function() Date.Now > at.AddSeconds(1.5))
+        Assert.False(Ui(Function() Application.OpenForms.OfType(Of RemindTootip).Any))
     End Sub
 
     <Fact>

@@ -12,8 +12,18 @@ Public Class StartTests
         Assert.Equal(now.Day.ToString, TextOf(g_MainForm, "lblDay"))
         Assert.Equal(GetWeekDesc(now), TextOf(g_MainForm, "lblWeek"))
         Assert.Contains("<Config ID=""DefaultNtpIP"" Value=""time.nist.gov"" />", FirstConfig)
-        Assert.Contains("<Config ID=""AutoHanderInteval"" Value=""60"" />", FirstConfig)
+        Assert.Contains("<Config ID=""AutoHanderInteval"" Value=""3600"" />", FirstConfig)
         Assert.Contains("<Config ID=""ShowCalendar"" Value=""False"" />", FirstConfig)
+    End Sub
+
+    <Fact>
+    Public Sub DateLabelsTurnOnTheFirstTickOfANewDay()
+        Ui(Sub()
+               SetMember(g_MainForm, "_IsJiaoShi", False)
+               SetMember(g_MainForm, "_time", Date.Now.AddDays(-1))
+               g_MainForm.lblDay.Text = "0"
+           End Sub)
+        WaitFor(Function() TextOf(g_MainForm, "lblDay") = Date.Now.Day.ToString, 3)
     End Sub
 
     <Fact>

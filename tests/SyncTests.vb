@@ -63,6 +63,39 @@ Public Class SyncTests
     End Sub
 
     <Fact>
+    Public Sub SyncMeasuresTheOffsetWhenTheReplyIsHeld()
+        Using peer As New NtpPeer(2)
+            peer.Delay = 1
+            Try
+                SyncByHand()
+                Assert.InRange(CDbl(Shown("lblTimeOffset").Replace(" ms", "")), -2050, -1950)
+            Finally
+                peer.Offset = 0
+                peer.Delay = 0
+                SyncByHand()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SyncBackAcrossAnHourSetsTheEarlierHour()
+        Dim now As Date = Date.Now
+        Using peer As New NtpPeer((now.Date.AddHours(now.Hour + 1).AddSeconds(1) - now).TotalSeconds)
+            Try
+                ' The program's clock is placed a second past the hour, then set 2 s back.
+                SyncByHand()
+                peer.Offset -= 2
+                SyncByHand()
+                Dim apart As Double = (Date.Parse(TextOf(g_MainForm, "lblTime")).TimeOfDay - Date.Now.AddSeconds(peer.Offset).TimeOfDay).TotalSeconds
+                Assert.InRange((apart + 129600) Mod 86400 - 43200, -2, 2)
+            Finally
+                peer.Offset = 0
+                SyncByHand()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ManualSyncWithNoServerReportsAReceiveError()
         SyncByHand()
         Assert.Equal("接收数据出错", Shown("lblResult"))
@@ -71,20 +104,27 @@ Public Class SyncTests
     <Fact>
     Public Sub AutomaticSyncByIntervalFromTheSettingsDialog()
         Using peer As New NtpPeer(0)
-            Dim dialog As SetConfig = Open(Of SetConfig)()
-            Ui(Sub()
-                   dialog.cbAuto.Checked = True
-                   dialog.rbHander.Checked = True
-                   dialog.txtHour.Text = "0"
-                   dialog.txtMinute.Text = "1"
-                   dialog.txtSecond.Text = "0"
-                   dialog.btnOK.PerformClick()
-               End Sub)
+            For Each minutes As String In {"1", "2"}
+                Dim dialog As SetConfig = Open(Of SetConfig)()
+                Ui(Sub()
+                       dialog.cbAuto.Checked = True
+                       dialog.rbHander.Checked = True
+                       dialog.txtHour.Text = "0"
+                       dialog.txtMinute.Text = minutes
+                       dialog.txtSecond.Text = "0"
+                       dialog.btnOK.PerformClick()
+                   End Sub)
+            Next
             Assert.True(g_InitAuto)
-            Assert.Equal(60, g_AutoHanderInteval)
+            Assert.Equal(120, g_AutoHanderInteval)
             g_AutoHanderInteval = 2
             WaitFor(Function() Shown("lblSntpServer") = "127.0.0.1" AndAlso Shown("lblTimeOffset").EndsWith(" ms"))
             Assert.Equal("收到返回信息包", Shown("lblResult"))
+            ' One timer and one handler, after a start with the interval saved and two OKs: one
+            ' sync every 2 s.
+            peer.Requests = 0
+            Threading.Thread.Sleep(4500)
+            Assert.InRange(peer.Requests, 1, 3)
         End Using
     End Sub
 
@@ -177,5 +217,35 @@ Public Class SyncTests
         Finally
             server.CloseServerCommunication()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub SntpServerTakesTheBestServersReferenceOnceSelected()
+        Using peer As New NtpPeer(0, "127.0.0.2")
+            g_sntpdataServer = {Server("对端", "127.0.0.2")}
+            g_IsOptimal = True
+            g_IsRunServer = True
+            Dim secondary As New SntpServer
+            secondary.start()
+            Try
+                Using client As New Net.Sockets.UdpClient
+                    client.Client.ReceiveTimeout = 2000
+                    client.Connect("127.0.0.1", 123)
+                    Dim from As Net.IPEndPoint = Nothing
+                    Dim request(47) As Byte
+                    request(0) = 27
+                    Dim reply As Byte() = Nothing
+                    WaitFor(Function()
+                                client.Send(request, request.Length)
+                                reply = client.Receive(from)
+                                Return reply(0) <> 220
+                            End Function)
+                    Assert.Equal(0, reply(0) >> 6)
+                    Assert.Equal("PEER", System.Text.Encoding.ASCII.GetString(reply, 12, 4))
+                End Using
+            Finally
+                secondary.CloseServerCommunication()
+            End Try
+        End Using
     End Sub
 End Class

@@ -175,8 +175,8 @@ Public Class MainForm
             End If
         End If
 
-        ' Both Timers.Timer instances raise Elapsed on thread-pool threads, and their handlers
-        ' write to labels and the tray icon directly. This must stay False or those writes throw.
+        ' The Timers.Timer handlers that write to the window raise Elapsed on its thread through
+        ' their SynchronizingObject; other threads reach it through Invoke.
         Control.CheckForIllegalCrossThreadCalls = False '设置为false 可以跨线程调用窗体上面的控件而不报错
         InitRemind(Date.Now) '初始化时，时间到了则提示
 
@@ -343,8 +343,10 @@ Public Class MainForm
         AddHandler _NotifyIcon.MouseDoubleClick, AddressOf NotifyIconMouseDoubleClick
         AddHandler _NotifyIcon.MouseClick, AddressOf NotifyIconMouseClick
 
-        ' Elapsed runs on a pool thread once a second and drives TimeTick.
-        g_Timer = New Timers.Timer()
+        ' Elapsed runs on the window's thread once a second and drives TimeTick. The timer that
+        ' StartAuto made for the automatic sync is the same one.
+        If g_Timer Is Nothing Then g_Timer = New Timers.Timer()
+        g_Timer.SynchronizingObject = Me
         g_Timer.Interval = 1000
         AddHandler g_Timer.Elapsed, AddressOf TimeTick
         g_Timer.Enabled = True
@@ -448,15 +450,15 @@ Public Class MainForm
     Private Sub SetTimeLable()
         Try
             ' After a sync, every tick redraws all date labels from GetLocalTime. Otherwise only
-            ' the time changes, and the date labels are refreshed only on a tick whose text is
-            ' exactly 23:59:59.
+            ' the time changes, and the date labels are refreshed on the first tick of a new day.
             If _IsJiaoShi Then '如果使用过校时，再为此属性赋值
                 Call DateResIni()
             Else
+                Dim lastDay As Date = _time.Date
                 _time = DateTime.Now
                 Dim NewT As String = _time.ToString("HH:mm:ss")
                 lblTime.Text = NewT
-                If NewT = "23:59:59" Then
+                If _time.Date <> lastDay Then
                     SetDateLable(_time)
                 End If
 
@@ -815,9 +817,8 @@ Public Class MainForm
             If Not Me.IsHandleCreated Then
                 Exit Sub
             End If
-            ' The delegate's own Invoke runs SetTimeLable synchronously on this timer thread, not
-            ' on the UI thread. The label writes only work because CheckForIllegalCrossThreadCalls
-            ' is turned off in MainForm_Load.
+            ' The delegate's own Invoke runs SetTimeLable synchronously on this thread, the
+            ' window's own, as g_Timer's SynchronizingObject is the form.
             Dim d As New DelSetDateLable(AddressOf SetTimeLable)
             d.Invoke()
 
@@ -840,12 +841,15 @@ Public Class MainForm
             If g_Remind.RemindDatetime = Date.Now.ToString("yyyy-MM-dd HH:mm:ss") Then
                 Select Case g_Remind.RemindMode
                     Case 0 '闪変托盘图标
-                        ' _Reminding stops a repeated match from adding another Elapsed handler to
-                        ' the flashing timer while it is already running.
+                        ' _Reminding stops a repeated match within the same second. The flashing
+                        ' timer gets its Elapsed handler once, when it is made.
                         If Not _Reminding Then
-                            If _timerRemindIco Is Nothing Then _timerRemindIco = New Timers.Timer()
+                            If _timerRemindIco Is Nothing Then
+                                _timerRemindIco = New Timers.Timer()
+                                _timerRemindIco.SynchronizingObject = Me
+                                AddHandler _timerRemindIco.Elapsed, AddressOf StartRemindIco
+                            End If
                             _timerRemindIco.Interval = 500
-                            AddHandler _timerRemindIco.Elapsed, AddressOf StartRemindIco
                             _timerRemindIco.Enabled = True
                             _Reminding = True
                         End If
@@ -873,8 +877,7 @@ Public Class MainForm
 
                 Dim rm As New showbwtx(AddressOf ShowRemindtip)
                 ' The tip window is created through Control.Invoke so that it belongs to the UI
-                ' thread and its message loop. A form shown straight from this pool thread would
-                ' have no loop to keep it running.
+                ' thread and its message loop; this tick already runs there.
                 Me.Invoke(rm, New Object() {g_Remind.RemindContent, g_Remind.RemindDatetime})
                 ' The next reminder is looked up from one second past now.
                 InitRemind(Date.Now.AddSeconds(1))
@@ -888,8 +891,8 @@ Public Class MainForm
     End Sub
     Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         Try
-            If Me.WindowState = FormWindowState.Minimized Then
-                ' Restore is offered only while minimized, and minimize only otherwise.
+            If Me.WindowState = FormWindowState.Minimized Or Not Me.Visible Then
+                ' Restore is offered only while minimized or hidden, and minimize only otherwise.
                 tsmiNomarl.Enabled = True
                 tsmiMin.Enabled = False
             Else
@@ -1045,6 +1048,7 @@ Public Class MainForm
                 pJiShi.setPic = GetImageResources("btn_pause")
                 If _TimerJishi Is Nothing Then
                     _TimerJishi = New Timers.Timer()
+                    _TimerJishi.SynchronizingObject = Me
                     _JiShiCount = 0
                 End If
                 _TimerJishi.Interval = 1000

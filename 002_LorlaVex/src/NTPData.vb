@@ -289,22 +289,22 @@ Public Class NTPData
     '==================================================================
     Private Sub DataArrival(ByVal sender As UdpClient, ByVal IPEndPoint As System.Net.IPEndPoint)
 
-        'define LoclRecvTime
-        LoclRecvTime = DateDiff(DateInterval.Second, CDate("1900-1-1"), Today) - 3600 * _TimeZone + (timeGetTime + MSTime) / 1000
-        If _TimeZone > 0 Then
-            If DateAndTime.Timer < 3600 * _TimeZone Then
-                LoclRecvTime = LoclRecvTime - 86400
-            End If
-        ElseIf _TimeZone < 0 Then
-            If DateAndTime.Timer > 3600 * Math.Abs(_TimeZone) And _TimeZone <> 0 And Math.Abs(_TimeZone) <> 1 Then
-                LoclRecvTime = LoclRecvTime + 86400
-            End If
-        ElseIf _TimeZone = 0 Then
-
-        End If
-
         Try
             RecvNTPData_Byte = sender.Receive(IPEndPoint)
+
+            'define LoclRecvTime
+            LoclRecvTime = DateDiff(DateInterval.Second, CDate("1900-1-1"), Today) - 3600 * _TimeZone + (timeGetTime + MSTime) / 1000
+            If _TimeZone > 0 Then
+                If DateAndTime.Timer < 3600 * _TimeZone Then
+                    LoclRecvTime = LoclRecvTime - 86400
+                End If
+            ElseIf _TimeZone < 0 Then
+                If DateAndTime.Timer > 3600 * Math.Abs(_TimeZone) And _TimeZone <> 0 And Math.Abs(_TimeZone) <> 1 Then
+                    LoclRecvTime = LoclRecvTime + 86400
+                End If
+            ElseIf _TimeZone = 0 Then
+
+            End If
 
             If _UpdateLocalTime Then
                 RaiseEvent SetResultText("收到返回信息包")
@@ -455,8 +455,6 @@ Public Class NTPData
                 DltTime = DltTime - 1
                 SysTime.wMinute = SysTime.wMinute + 60
             End If
-
-            DltTime = Math.Abs(DltTime)
 
             SysTime.wHour = SysTime.wHour + (DltTime Mod 24)
 

@@ -412,8 +412,8 @@ Public Module PubModule
                 RemoveHandler g_Timer.Elapsed, AddressOf timertick_ByDay
         End Select
         ' The timer always ticks once a second, so any longer interval or daily time has to be
-        ' handled inside the attached handler. Elapsed is raised on a thread-pool thread, because
-        ' no SynchronizingObject is set.
+        ' handled inside the attached handler. Form_Init keeps this timer for TimeTick and sets
+        ' its SynchronizingObject, so Elapsed is raised on the window's thread.
         g_Timer.Interval = 1000
         g_Timer.Enabled = True
     End Sub
@@ -469,6 +469,7 @@ Public Module PubModule
             Dim ds As DataSet = GetResultBySQL(strsql)
             Dim msg As String = ""
             Dim ret As Integer
+            g_Remind = Nothing
             If ds IsNot Nothing And ds.Tables IsNot Nothing Then
                 If ds.Tables.Count > 0 Then
                     Dim iCount As Integer = ds.Tables(0).Rows.Count
@@ -483,8 +484,8 @@ Public Module PubModule
                 End If
             End If
             ' ret is an Integer, so ret.ToString is never empty and only IsHandleCreated decides.
-            ' When no reminder is found, msg stays "" and the displayed text is cleared, while
-            ' g_Remind keeps its previous values.
+            ' When no reminder is found, msg stays "" and the displayed text is cleared, and
+            ' g_Remind holds none.
             If g_MainForm.IsHandleCreated And Not ret.ToString = "" Then
                 g_MainForm.pJiShi.SetRemindTxt = msg
             End If

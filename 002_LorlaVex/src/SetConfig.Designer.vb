@@ -280,7 +280,7 @@ Partial Class SetConfig
         '
         Me.cbHour.Enabled = False
         Me.cbHour.Location = New System.Drawing.Point(154, 72)
-        Me.cbHour.Maximum = New Decimal(New Integer() {24, 0, 0, 0})
+        Me.cbHour.Maximum = New Decimal(New Integer() {23, 0, 0, 0})
         Me.cbHour.Name = "cbHour"
         Me.cbHour.Size = New System.Drawing.Size(35, 21)
         Me.cbHour.TabIndex = 8

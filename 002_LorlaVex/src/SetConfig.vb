@@ -201,6 +201,10 @@ Public Class SetConfig
                     If g_Timer Is Nothing Then
                         g_Timer = New System.Timers.Timer
                     End If
+                    ' AddHandler attaches again on every OK, so the attached copy comes off first.
+                    RemoveHandler g_Timer.Elapsed, AddressOf timertick_Handle
+                    RemoveHandler g_Timer.Elapsed, AddressOf timertick_ByDay
+                    RemoveHandler g_Timer.Elapsed, AddressOf timertick_Auto
 
                     Select Case g_AutoType
                         Case 0
@@ -367,7 +371,7 @@ Public Class SetConfig
                     ' A duplicate means the same name and IP pair; the same name with another IP
                     ' is accepted.
                     If nname = g_sntpdataServer(i).name And ip = g_sntpdataServer(i).IP Then
-                        MsgBox("此服务名和IP地址已存在", , g_TimeOut)
+                        MsgBox("此服务名和IP地址已存在", , g_Title)
                         Return
                     End If
                 Next

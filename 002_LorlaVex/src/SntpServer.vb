@@ -60,10 +60,10 @@ Public Class SntpServer
         If g_IsRunServer Then
             _sntpstart = New NTPData(True)
             AddHandler _sntpstart.EndEvent, AddressOf Me.updateCompleted
-            UpdateLocalServer()
-            ReceiveData()
             ' Replies carry INIT until updateCompleted reports the result of the upstream sync.
             g_status = status.init
+            UpdateLocalServer()
+            ReceiveData()
         End If
     End Sub
 
@@ -208,8 +208,12 @@ Public Class SntpServer
             Dim serverip As String = ""
 
             If g_IsOptimal Then '选择时钟源选择优先选地理位置离本地最近的国家节点
+                ' Once the selection has ended, the server syncs against the best server.
                 If tOptimalServer Is Nothing Then
-                    tOptimalServer = New Threading.Thread(AddressOf SelectOptimalServer)
+                    tOptimalServer = New Threading.Thread(Sub()
+                                                              SelectOptimalServer()
+                                                              SyncUpstream(g_OptimalIP)
+                                                          End Sub)
                 End If
                 tOptimalServer.IsBackground = True
                 tOptimalServer.Start()
@@ -220,16 +224,20 @@ Public Class SntpServer
                 Else
                     serverip = g_DefaulServerIP
                 End If
-                ' The server never syncs from the loopback address or from this machine by IP or
-                ' name, because that would make it its own source.
-                If serverip <> "127.0.0.1" And serverip <> g_LocalIP And serverip <> g_localName Then
-                    _sntpstart.HostName = serverip
-                    _sntpstart.SendNTPPacket()
-                End If
+                SyncUpstream(serverip)
             End If
         Catch ex As Exception
             WriteDebugLog(ex)
         End Try
+    End Sub
+
+    Private Sub SyncUpstream(ByVal serverip As String)
+        ' The server never syncs from the loopback address or from this machine by IP or
+        ' name, because that would make it its own source.
+        If serverip <> "127.0.0.1" And serverip <> g_LocalIP And serverip <> g_localName Then
+            _sntpstart.HostName = serverip
+            _sntpstart.SendNTPPacket()
+        End If
     End Sub
 
     Private Sub updateCompleted()
