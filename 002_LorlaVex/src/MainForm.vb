@@ -176,7 +176,8 @@ Public Class MainForm
         End If
 
         ' The Timers.Timer handlers that write to the window raise Elapsed on its thread through
-        ' their SynchronizingObject; other threads reach it through Invoke.
+        ' their SynchronizingObject. A manual sync's NTPData events still write to the 校时 panel
+        ' from their own thread, and those writes need this False.
         Control.CheckForIllegalCrossThreadCalls = False '设置为false 可以跨线程调用窗体上面的控件而不报错
         InitRemind(Date.Now) '初始化时，时间到了则提示
 
