@@ -183,37 +183,42 @@ Public Class SyncTests
         Assert.Equal("网络通信出错", Shown("lblResult"))
     End Sub
 
+    ''' <summary>
+    ''' Sends a 48-byte request with this first byte to the server on 127.0.0.1:123 and returns
+    ''' its reply.
+    ''' </summary>
+    Private Function Query(ByVal firstByte As Byte) As Byte()
+        Using client As New Net.Sockets.UdpClient
+            client.Client.ReceiveTimeout = 2000
+            client.Connect("127.0.0.1", 123)
+            Dim request(47) As Byte
+            request(0) = firstByte
+            client.Send(request, request.Length)
+            Return client.Receive(Nothing)
+        End Using
+    End Function
+
     <Fact>
     Public Sub SntpServerAnswersVersion3RequestsOnly()
         g_IsRunServer = True
         Dim server As New SntpServer
         server.start()
         Try
-            Using client As New Net.Sockets.UdpClient
-                client.Client.ReceiveTimeout = 2000
-                client.Connect("127.0.0.1", 123)
-                Dim from As Net.IPEndPoint = Nothing
-                Dim request(47) As Byte
-                request(0) = 27
-                client.Send(request, request.Length)
-                Dim reply As Byte() = client.Receive(from)
-                Assert.Equal(220, CInt(reply(0)))
-                Assert.Equal("INIT", System.Text.Encoding.ASCII.GetString(reply, 12, 4))
+            Dim reply As Byte() = Query(27)
+            Assert.Equal(220, CInt(reply(0)))
+            Assert.Equal("INIT", System.Text.Encoding.ASCII.GetString(reply, 12, 4))
 
-                g_status = status.normal
-                Dim ended As New Threading.ManualResetEvent(False)
-                Dim ntp As New NTPData(False)
-                ntp.HostName = "127.0.0.1"
-                AddHandler ntp.EndEvent, Sub() ended.Set()
-                ntp.SendNTPPacket()
-                Assert.True(ended.WaitOne(10000))
-                Assert.True(ntp.BResult)
-                Assert.InRange(ntp.LocalClockOffset, -0.1, 0.1)
+            g_status = status.normal
+            Dim ended As New Threading.ManualResetEvent(False)
+            Dim ntp As New NTPData(False)
+            ntp.HostName = "127.0.0.1"
+            AddHandler ntp.EndEvent, Sub() ended.Set()
+            ntp.SendNTPPacket()
+            Assert.True(ended.WaitOne(10000))
+            Assert.True(ntp.BResult)
+            Assert.InRange(ntp.LocalClockOffset, -0.1, 0.1)
 
-                request(0) = 35
-                client.Send(request, request.Length)
-                Assert.Throws(Of Net.Sockets.SocketException)(Function() client.Receive(from))
-            End Using
+            Assert.Throws(Of Net.Sockets.SocketException)(Function() Query(35))
         Finally
             server.CloseServerCommunication()
         End Try
@@ -228,21 +233,13 @@ Public Class SyncTests
             Dim secondary As New SntpServer
             secondary.start()
             Try
-                Using client As New Net.Sockets.UdpClient
-                    client.Client.ReceiveTimeout = 2000
-                    client.Connect("127.0.0.1", 123)
-                    Dim from As Net.IPEndPoint = Nothing
-                    Dim request(47) As Byte
-                    request(0) = 27
-                    Dim reply As Byte() = Nothing
-                    WaitFor(Function()
-                                client.Send(request, request.Length)
-                                reply = client.Receive(from)
-                                Return reply(0) <> 220
-                            End Function)
-                    Assert.Equal(0, reply(0) >> 6)
-                    Assert.Equal("PEER", System.Text.Encoding.ASCII.GetString(reply, 12, 4))
-                End Using
+                Dim reply As Byte() = Nothing
+                WaitFor(Function()
+                            reply = Query(27)
+                            Return reply(0) <> 220
+                        End Function)
+                Assert.Equal(0, reply(0) >> 6)
+                Assert.Equal("PEER", System.Text.Encoding.ASCII.GetString(reply, 12, 4))
             Finally
                 secondary.CloseServerCommunication()
             End Try
