@@ -46,6 +46,9 @@ Public Class LunarTests
         Assert.Equal("除夕", New CNDate(#2/5/2027#).GetLunarHolDay())
         Assert.Equal("冬至", New CNDate(#12/22/2026#).GetLunarHolDay())
         Assert.Equal("立春", New CNDate(#2/3/2025#).GetLunarHolDay())
+        Assert.Equal("芒种", New CNDate(#6/5/2026#).GetLunarHolDay())
+        Assert.Equal("", New CNDate(#6/6/2026#).GetLunarHolDay())
+        Assert.Equal("处暑", New CNDate(#8/22/2024#).GetLunarHolDay())
         Assert.Equal("", New CNDate(#8/1/2025#).GetLunarHolDay())
         Assert.Equal("", New CNDate(#12/16/2026#).GetLunarHolDay())
     End Sub

@@ -6,12 +6,6 @@ Public Class CNDate
 
     Private Shared ReadOnly TermNames As String() = {"小寒", "大寒", "立春", "雨水", "惊蛰", "春分", "清明", "谷雨", "立夏", "小满", "芒种", "夏至",
         "小暑", "大暑", "立秋", "处暑", "白露", "秋分", "寒露", "霜降", "立冬", "小雪", "大雪", "冬至"}
-    ''' <summary>
-    ''' Minutes from the start of the tropical year to each term.
-    ''' </summary>
-    Private Shared ReadOnly TermMinutes As Integer() = {0, 21208, 42467, 63836, 85337, 107014, 128867, 150921, 173149, 195551, 218072, 240693,
-        263343, 285989, 308563, 331033, 353350, 375494, 397447, 419210, 440795, 462224, 483532, 504758}
-
     Public Sub New(ByVal dt As Date)
         _date = dt.Date
     End Sub
@@ -32,11 +26,23 @@ Public Class CNDate
             If lunar.LunarMonth = 12 And nextDay.LunarMonth = 1 And nextDay.LunarDay = 1 Then Return "除夕"
         End If
 
-        ' Each month holds two terms; a year is 31556925974.7 ms, counted from 1900-01-06 02:05.
-        For term As Integer = (_date.Month - 1) * 2 To (_date.Month - 1) * 2 + 1
-            Dim at As Date = New Date(1900, 1, 6, 2, 5, 0).AddMilliseconds(31556925974.7 * (_date.Year - 1900) + TermMinutes(term) * 60000.0)
-            If at.Day = _date.Day Then Return TermNames(term)
-        Next
+        ' A term falls on the date when the sun's apparent longitude passes a multiple of 15° between
+        ' its 00:00 and the next day's 00:00 in China's time (UTC+8); 285° is 小寒.
+        Dim startAt As Double = Math.Floor(SunLongitude(_date.AddHours(-8)) / 15)
+        Dim endAt As Double = Math.Floor(SunLongitude(_date.AddHours(16)) / 15)
+        If endAt <> startAt Then Return TermNames((CInt(endAt) + 5) Mod 24)
         Return ""
+    End Function
+
+    ''' <summary>
+    ''' The sun's apparent longitude in degrees at an instant in UTC, by the low-precision solar position.
+    ''' </summary>
+    Private Shared Function SunLongitude(ByVal utc As Date) As Double
+        Dim t As Double = (utc - New Date(2000, 1, 1, 12, 0, 0)).TotalDays / 36525
+        Dim m As Double = (357.52911 + 35999.05029 * t - 0.0001537 * t * t) * Math.PI / 180
+        Dim c As Double = (1.914602 - 0.004817 * t - 0.000014 * t * t) * Math.Sin(m) + (0.019993 - 0.000101 * t) * Math.Sin(2 * m) + 0.000289 * Math.Sin(3 * m)
+        Dim omega As Double = (125.04 - 1934.136 * t) * Math.PI / 180
+        Dim lambda As Double = 280.46646 + 36000.76983 * t + 0.0003032 * t * t + c - 0.00569 - 0.00478 * Math.Sin(omega)
+        Return (lambda Mod 360 + 360) Mod 360
     End Function
 End Class
