@@ -45,30 +45,11 @@ Public Class SyncTests
         Return New str_SntpData With {.name = name, .IP = ip}
     End Function
 
-    <Fact>
-    Public Sub ManualSyncShowsTheOffsetAndMovesTheClock()
-        Using peer As New NtpPeer(5.25)
+    ' Runs a test against a peer, then syncs the program's clock back to a peer at no offset.
+    Private Sub WithPeer(ByVal offset As Double, ByVal test As Action(Of NtpPeer))
+        Using peer As New NtpPeer(offset)
             Try
-                SyncByHand()
-                Assert.Equal("127.0.0.1", Shown("lblSntpServer"))
-                Assert.Equal("收到返回信息包", Shown("lblResult"))
-                Assert.Matches("^-52[45]\d\.\d ms$", Shown("lblTimeOffset"))
-                Dim ahead As Double = (Date.Parse(TextOf(g_MainForm, "lblTime")) - Date.Now).TotalSeconds
-                Assert.InRange(ahead, 4, 7)
-            Finally
-                peer.Offset = 0
-                SyncByHand()
-            End Try
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub SyncMeasuresTheOffsetWhenTheReplyIsHeld()
-        Using peer As New NtpPeer(2)
-            peer.Delay = 1
-            Try
-                SyncByHand()
-                Assert.InRange(CDbl(Shown("lblTimeOffset").Replace(" ms", "")), -2050, -1950)
+                test(peer)
             Finally
                 peer.Offset = 0
                 peer.Delay = 0
@@ -78,21 +59,38 @@ Public Class SyncTests
     End Sub
 
     <Fact>
+    Public Sub ManualSyncShowsTheOffsetAndMovesTheClock()
+        WithPeer(5.25, Sub(peer)
+                           SyncByHand()
+                           Assert.Equal("127.0.0.1", Shown("lblSntpServer"))
+                           Assert.Equal("收到返回信息包", Shown("lblResult"))
+                           Assert.Matches("^-52[45]\d\.\d ms$", Shown("lblTimeOffset"))
+                           Dim ahead As Double = (Date.Parse(TextOf(g_MainForm, "lblTime")) - Date.Now).TotalSeconds
+                           Assert.InRange(ahead, 4, 7)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SyncMeasuresTheOffsetWhenTheReplyIsHeld()
+        WithPeer(2, Sub(peer)
+                        peer.Delay = 1
+                        SyncByHand()
+                        Assert.InRange(CDbl(Shown("lblTimeOffset").Replace(" ms", "")), -2050, -1950)
+                    End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SyncBackAcrossAnHourSetsTheEarlierHour()
         Dim now As Date = Date.Now
-        Using peer As New NtpPeer((now.Date.AddHours(now.Hour + 1).AddSeconds(1) - now).TotalSeconds)
-            Try
-                ' The program's clock is placed a second past the hour, then set 2 s back.
-                SyncByHand()
-                peer.Offset -= 2
-                SyncByHand()
-                Dim apart As Double = (Date.Parse(TextOf(g_MainForm, "lblTime")).TimeOfDay - Date.Now.AddSeconds(peer.Offset).TimeOfDay).TotalSeconds
-                Assert.InRange((apart + 129600) Mod 86400 - 43200, -2, 2)
-            Finally
-                peer.Offset = 0
-                SyncByHand()
-            End Try
-        End Using
+        WithPeer((now.Date.AddHours(now.Hour + 1).AddSeconds(1) - now).TotalSeconds,
+                 Sub(peer)
+                     ' The program's clock is placed a second past the hour, then set 2 s back.
+                     SyncByHand()
+                     peer.Offset -= 2
+                     SyncByHand()
+                     Dim apart As Double = (Date.Parse(TextOf(g_MainForm, "lblTime")).TimeOfDay - Date.Now.AddSeconds(peer.Offset).TimeOfDay).TotalSeconds
+                     Assert.InRange((apart + 129600) Mod 86400 - 43200, -2, 2)
+                 End Sub)
     End Sub
 
     <Fact>
