@@ -25,17 +25,22 @@ namespace FormTest
             return gp;
         }
         /// <summary>
-        /// The base OnResize is not called, so Resize handlers on this panel do not run.
+        /// The region is rebuilt, the previous one and the path released, then the base OnResize
+        /// runs the Resize handlers.
         /// </summary>
         protected override void OnResize(EventArgs eventargs)
         {
-            GraphicsPath path = new GraphicsPath();
             Rectangle r1 = new Rectangle(0, 0, this.Width, this.Height);
             // 38 is the arc box size, giving corners of 19 pixel radius.
-            path = CreateRound(r1, 38);
-            Region r = new Region(path);
-            this.Region = r;
+            using (GraphicsPath path = CreateRound(r1, 38))
+            {
+                Region old = this.Region;
+                Region r = new Region(path);
+                this.Region = r;
+                if (old != null) old.Dispose();
+            }
             this.Refresh();
+            base.OnResize(eventargs);
         }
     }
 }

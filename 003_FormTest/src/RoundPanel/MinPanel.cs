@@ -30,15 +30,20 @@ namespace RoundPanel
         }
 
         /// <summary>
-        /// The base OnResize is not called, so Resize handlers on this panel do not run.
+        /// The region is rebuilt, the previous one and the path released, then the base OnResize
+        /// runs the Resize handlers.
         /// </summary>
         protected override void OnResize(EventArgs eventargs)
         {
-            GraphicsPath path = new GraphicsPath();
             Rectangle r1 = new Rectangle(0, 0, this.Width, this.Height);
-            path = CreateRound(r1, 20);
-            this.Region = new Region(path);
+            using (GraphicsPath path = CreateRound(r1, 20))
+            {
+                Region old = this.Region;
+                this.Region = new Region(path);
+                if (old != null) old.Dispose();
+            }
             this.Refresh();
+            base.OnResize(eventargs);
         }
     }
 }
