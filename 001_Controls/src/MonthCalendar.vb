@@ -21,7 +21,9 @@ Public Class MonthCalendar
         ' AppliedDPI is the current user's scaling. _d is roughly Dpi/96, e.g. 120 gives 24 *
         ' 0.0104166 + 1 = 1.25. Below 96 or from 144 up, _d stays 1 unless the Windows name
         ' contains XP.
-        Dim Dpi As Integer = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics").GetValue("AppliedDPI")
+        Dim metrics As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics")
+        Dim Dpi As Integer = metrics.GetValue("AppliedDPI")
+        metrics.Close()
         Dim versionname As String, subkey As RegistryKey
         If Dpi > 96 And Dpi < 144 Then
             _d = Math.Round(CDbl((Dpi - 96) * 0.0104166 + 1), 2)
@@ -30,6 +32,7 @@ Public Class MonthCalendar
         Else
             subkey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Windows NT\\CurrentVersion")
             versionname = subkey.GetValue("ProductName").ToString
+            subkey.Close()
             If versionname.Contains("XP") Then
                 _d = Math.Round(CDbl((Dpi - 96) * 0.0104166 + 1), 2)
                 SetFontSize(lblMonth, _d)
@@ -73,11 +76,11 @@ Public Class MonthCalendar
     End Sub
 
     ''' <summary>
-    ''' Only descendants of c are resized, depth first; the font of c itself is left as it is.
+    ''' c and its descendants are resized, depth first.
     ''' </summary>
     Private Sub SetFontSize(ByVal c As Control, ByVal s As Decimal)
+        c.Font = New Font(c.Font.FontFamily, (c.Font.Size / s))
         For Each _c As Control In c.Controls
-            _c.Font = New Font(_c.Font.FontFamily, (_c.Font.Size / s))
             SetFontSize(_c, s)
         Next
     End Sub
@@ -108,7 +111,9 @@ Public Class MonthCalendar
 
         Dim SolidObj As New SolidBrush(Color.White)
         Dim Font As New Font(New FontFamily("Arial"), 6.5, FontStyle.Regular)
+        Dim designFont As Font = Font
         Font = New Font(Font.FontFamily, (Font.Size / _d))
+        designFont.Dispose()
         Dim Rect As Rectangle
         Dim day As Integer
         ' With n at most 6 and 31 days, the last day is in cell 36, so row 6 never draws.
@@ -128,6 +133,8 @@ Public Class MonthCalendar
                 End If
             Next
         Next
+        SolidObj.Dispose()
+        Font.Dispose()
     End Sub
 
     ''' <summary>
@@ -239,13 +246,16 @@ Public Class MonthCalendar
 
     Private Sub picWeek_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picWeek.Paint
         Dim Font As New Font(New FontFamily("黑体"), 9, FontStyle.Bold)
+        Dim designFont As Font = Font
         Font = New Font(Font.FontFamily, (Font.Size / _d))
+        designFont.Dispose()
         Dim Rect As Rectangle
         For i As Integer = 0 To 6
             ' The header columns reuse the day-cell sizes so weekdays line up over the grid.
             Rect = New Rectangle(3 + i * ClipWidth, 3, FontWidth, FontHeight + 1)
             TextRenderer.DrawText(e.Graphics, Week(i).ToString, Font, Rect, Color.FromArgb(205, 203, 203), Color.FromArgb(58, 54, 55))
         Next
+        Font.Dispose()
     End Sub
 
     Public Event CMouseMove(ByVal e As MouseEventArgs)
