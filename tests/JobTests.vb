@@ -67,6 +67,8 @@ Public Class JobTests
             Assert.StartsWith(g_Title & "|", duplicate)
             Assert.Contains("此服务名和IP地址已存在", duplicate)
 
+            ' With Config.xml missing, the choice is still saved.
+            IO.File.Delete(Folder & "/Config.xml")
             Ui(Sub()
                    dialog.ListBox.SelectedItem = "本机 127.0.0.1"
                    dialog.btnSelected.PerformClick()
@@ -183,5 +185,16 @@ Public Class JobTests
         WriteDebugLog("日志测试")
         Dim log As String = IO.File.ReadAllText(Folder & "/Log/" & Date.Now.ToString("yyyy-MM-dd") & "DebugLog.txt", System.Text.Encoding.Unicode)
         Assert.Contains("---->日志测试", log)
+
+        ' Where the Log folder can't be made, logging fails quietly.
+        Dim blocked As String = Folder & "/blocked"
+        IO.Directory.CreateDirectory(blocked)
+        IO.File.WriteAllText(blocked & "/Log", "")
+        Try
+            g_ResourcesPath = blocked
+            WriteDebugLog("日志测试")
+        Finally
+            g_ResourcesPath = Folder
+        End Try
     End Sub
 End Class

@@ -141,7 +141,15 @@ Public Class SyncTests
             ' OK clears g_IsAuto once the message box has closed.
             WaitFor(Function() Not g_IsAuto)
             Assert.False(g_InitAuto)
-            Ui(Sub() dialog.Close())
+            ' Corrected, the same dialog's OK turns the automatic sync on.
+            Ui(Sub()
+                   dialog.txtHour.Text = "0"
+                   dialog.txtMinute.Text = "1"
+                   dialog.txtSecond.Text = "0"
+                   dialog.btnOK.PerformClick()
+               End Sub)
+            Assert.True(g_InitAuto)
+            g_InitAuto = False
         Next
     End Sub
 
@@ -219,6 +227,25 @@ Public Class SyncTests
             Assert.Throws(Of Net.Sockets.SocketException)(Function() Query(35))
         Finally
             server.CloseServerCommunication()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SettingsStartTheSntpServerAndKeepItWhenItsBoxIsToggledBack()
+        Try
+            For Each toggles As Boolean() In {({True}), ({False, True})}
+                Dim dialog As SetConfig = Open(Of SetConfig)()
+                Ui(Sub()
+                       For Each value As Boolean In toggles
+                           dialog.cbSetServer.Checked = value
+                       Next
+                       dialog.btnOK.PerformClick()
+                   End Sub)
+                Assert.Equal("INIT", System.Text.Encoding.ASCII.GetString(Query(27), 12, 4))
+            Next
+        Finally
+            If g_ServerStart IsNot Nothing Then g_ServerStart.CloseServerCommunication()
+            g_ServerStart = Nothing
         End Try
     End Sub
 

@@ -48,7 +48,9 @@ Public Class AxMsgBox
             Me.Close()
         End If
 
-        Dim defaultDPI As Integer = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics").GetValue("AppliedDPI")
+        Dim metrics As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics")
+        Dim defaultDPI As Integer = metrics.GetValue("AppliedDPI")
+        metrics.Close()
         If defaultDPI > 96 Then
             ' At AppliedDPI 120, (120-96)*0.0104166+1 rounds to 1.25, so zoom grows by about 1/96
             ' per DPI step.
@@ -82,7 +84,7 @@ Public Class AxMsgBox
         For Each cc In c.Controls
             ' Point sizes render larger at higher DPI, so dividing by zoom keeps the text near its
             ' 96-DPI pixel size. At zoom 1.25 a 10pt font becomes 8pt.
-            cc.Font = New Font(cc.Font.FontFamily, cc.Font.Size / Convert.ToSingle(s))
+            cc.Font = New Font(cc.Font.FontFamily, cc.Font.Size / Convert.ToSingle(s), cc.Font.Style)
             SetFontSize(cc, s)
         Next
     End Sub

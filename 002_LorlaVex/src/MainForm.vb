@@ -70,7 +70,7 @@ Public Class MainForm
 
     '定义一个委托，下面的那个函数就是需要委托的方法
     Private Delegate Sub DelSetDateLable()
-    Private WM_COPYDATA = 17
+    Private WM_COPYDATA = &H4A
 
     Delegate Sub delUpdateComplete(ByVal result As String, ByVal hostname As String, ByVal timeoffset As String)
 
@@ -251,7 +251,7 @@ Public Class MainForm
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        ' Any message numbered WM_COPYDATA (17) makes this instance save its position, drop its
+        ' Any message numbered WM_COPYDATA (&H4A) makes this instance save its position, drop its
         ' tray icon and end itself.
         If m.Msg = WM_COPYDATA Then
             '接收到另一个实例的消息，然后处理自己，最后关闭自己
@@ -992,7 +992,7 @@ Public Class MainForm
                         HostIP = g_DefaulServerIP
                     End If
 
-                    _NTPData.HostName = g_DefaulServerIP
+                    _NTPData.HostName = HostIP
                     ' Handlers are attached before SendNTPPacket so no callback from the request
                     ' is missed.
                     AddHandler _NTPData.SetResultText, AddressOf Me.SetResultLbl
@@ -1122,7 +1122,7 @@ Public Class MainForm
         Dim xn As Integer = Math.Abs(MonthCalendar._x - e.X)
         Dim yn As Integer = Math.Abs(MonthCalendar._y - e.Y)
 
-        If MonthCalendar._x <> 0 And MonthCalendar._x <> 0 And _Flag Then
+        If MonthCalendar._x <> 0 And MonthCalendar._y <> 0 And _Flag Then
             ' After a day click, moving the pointer more than 8 px across or 5 px up or down from
             ' the calendar's stored point restores the current date and the per-tick redraw.
             If xn > 8 Or yn > 5 Then

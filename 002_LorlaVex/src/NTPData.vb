@@ -170,7 +170,7 @@ Public Class NTPData
     ''' HostName is used only for the event; the address is resolved from _HostName.
     ''' </summary>
     Private Sub SendDate(ByVal HostName As String)
-        Dim SendSocket As UdpClient
+        Dim SendSocket As UdpClient = Nothing
         Dim IPEndPoint As Net.IPEndPoint
         Try
             SendNTPFlag = 1
@@ -252,6 +252,7 @@ Public Class NTPData
             End If
             RaiseEvent EndEvent()
         Finally
+            If SendSocket IsNot Nothing Then SendSocket.Close()
             If Not t Is Nothing Then
                 Try
                     t.Abort()
@@ -577,7 +578,7 @@ Public Class NTPData
 
     Public ReadOnly Property TransmitTimestamp() As Byte()
         Get
-            Dim _TransmitTimestamp(8) As Byte
+            Dim _TransmitTimestamp(7) As Byte
             ' The transmit timestamp starts at byte 40 and is copied in wire order.
             Array.Copy(RecvNTPData_Byte, 40, _TransmitTimestamp, 0, 8)
             Return _TransmitTimestamp

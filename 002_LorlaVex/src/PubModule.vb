@@ -76,9 +76,8 @@ Public Module PubModule
             Fso.WriteLine(Date.Now.ToString("yyyy-MM-dd HH:mm:ss:") + "---->" + ex.Source + "," + ex.TargetSite.ToString + "," + ex.StackTrace + "|" + ex.Message)
             Fso.Close()
         Catch ex_e As Exception
-            ' A failure while logging is rethrown, so a WriteDebugLog call inside a Catch block
-            ' can still throw to its caller.
-            Throw ex_e
+            ' A failure while logging is dropped, so a WriteDebugLog call inside a Catch block
+            ' never throws to its caller.
         End Try
     End Sub
 
@@ -92,7 +91,6 @@ Public Module PubModule
             Fso.WriteLine(Date.Now.ToString("yyyy-MM-dd HH:mm:ss:") + "---->" + ex)
             Fso.Close()
         Catch ex_e As Exception
-            Throw ex_e
         End Try
     End Sub
 
@@ -201,36 +199,34 @@ Public Module PubModule
                 Else
                     g_IsAuto = ReadConfigFile(filename, "IsAuto")
                 End If
-                ' The Auto* keys are read only when IsAuto is set; otherwise those globals keep
-                ' their defaults, and SetRegKeyClosing later saves those defaults.
-                If g_IsAuto Then
-                    If ReadConfigFile(filename, "AutoType") Is Nothing Then
-                        SetConfigValue(filename, "AutoType", g_AutoType)
-                    Else
-                        g_AutoType = ReadConfigFile(filename, "AutoType")
-                    End If
-                    If ReadConfigFile(filename, "AutoHanderInteval") Is Nothing Then
-                        SetConfigValue(filename, "AutoHanderInteval", g_AutoHanderInteval)
-                    Else
-                        g_AutoHanderInteval = ReadConfigFile(filename, "AutoHanderInteval")
-                    End If
-                    If ReadConfigFile(filename, "AutoByDayTimeHour") Is Nothing Then
-                        SetConfigValue(filename, "AutoByDayTimeHour", g_AutoByDayTimeHour)
-                    Else
-                        g_AutoByDayTimeHour = ReadConfigFile(filename, "AutoByDayTimeHour")
-                    End If
-                    If ReadConfigFile(filename, "AutoByDayTimeMinute") Is Nothing Then
-                        SetConfigValue(filename, "AutoByDayTimeMinute", g_AutoByDayTimeMinute)
-                    Else
-                        g_AutoByDayTimeMinute = ReadConfigFile(filename, "AutoByDayTimeMinute")
-                    End If
-                    If ReadConfigFile(filename, "AutoByDayTimeSecond") Is Nothing Then
-                        SetConfigValue(filename, "AutoByDayTimeSecond", g_AutoByDayTimeSecond)
-                    Else
-                        g_AutoByDayTimeSecond = ReadConfigFile(filename, "AutoByDayTimeSecond")
-                    End If
-                    StartAuto()
+                ' The Auto* keys are read whether or not IsAuto is set, so SetRegKeyClosing saves
+                ' them back unchanged; the automatic sync starts only when IsAuto is set.
+                If ReadConfigFile(filename, "AutoType") Is Nothing Then
+                    SetConfigValue(filename, "AutoType", g_AutoType)
+                Else
+                    g_AutoType = ReadConfigFile(filename, "AutoType")
                 End If
+                If ReadConfigFile(filename, "AutoHanderInteval") Is Nothing Then
+                    SetConfigValue(filename, "AutoHanderInteval", g_AutoHanderInteval)
+                Else
+                    g_AutoHanderInteval = ReadConfigFile(filename, "AutoHanderInteval")
+                End If
+                If ReadConfigFile(filename, "AutoByDayTimeHour") Is Nothing Then
+                    SetConfigValue(filename, "AutoByDayTimeHour", g_AutoByDayTimeHour)
+                Else
+                    g_AutoByDayTimeHour = ReadConfigFile(filename, "AutoByDayTimeHour")
+                End If
+                If ReadConfigFile(filename, "AutoByDayTimeMinute") Is Nothing Then
+                    SetConfigValue(filename, "AutoByDayTimeMinute", g_AutoByDayTimeMinute)
+                Else
+                    g_AutoByDayTimeMinute = ReadConfigFile(filename, "AutoByDayTimeMinute")
+                End If
+                If ReadConfigFile(filename, "AutoByDayTimeSecond") Is Nothing Then
+                    SetConfigValue(filename, "AutoByDayTimeSecond", g_AutoByDayTimeSecond)
+                Else
+                    g_AutoByDayTimeSecond = ReadConfigFile(filename, "AutoByDayTimeSecond")
+                End If
+                If g_IsAuto Then StartAuto()
             End If
         Catch ex As Exception
         End Try

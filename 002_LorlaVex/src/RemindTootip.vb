@@ -41,7 +41,9 @@ Public Class RemindTootip
         Else
             Me.Close()
         End If
-        dpiVal = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics").GetValue("AppliedDPI")
+        Dim metrics As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics")
+        dpiVal = metrics.GetValue("AppliedDPI")
+        metrics.Close()
         If dpiVal > 96 And dpiVal < 144 Then
             ' 0.0104166 is about 1/96, so this is AppliedDPI/96 rounded to two places. At 120 DPI
             ' it gives 1.25, and a 10pt font becomes 8pt.
@@ -60,7 +62,7 @@ Public Class RemindTootip
         ' skipped without stopping the walk.
         For Each ctl As Control In c.Controls
             Try
-                ctl.Font = New System.Drawing.Font(ctl.Font.FontFamily, CType(ctl.Font.Size / Convert.ToSingle(s), Single))
+                ctl.Font = New System.Drawing.Font(ctl.Font.FontFamily, CType(ctl.Font.Size / Convert.ToSingle(s), Single), ctl.Font.Style)
             Catch ex As Exception
             End Try
             SetFontSize(ctl, s)

@@ -183,7 +183,8 @@ Public Class SetConfig
             End If
             If _AutoUpdateTime Then
 
-
+                ' The checkbox decides, also after an OK that a wrong interval turned back.
+                g_IsAuto = cbAuto.Checked
                 If g_IsAuto Then
                     Dim reg As Regex = New Regex("^[0-9]+$")
                     If g_AutoType = 0 Then
@@ -323,24 +324,25 @@ Public Class SetConfig
             Else
                 g_IsRunServer = False
             End If
-            ' The server is started only when it goes from off to on. Every other path closes any
-            ' existing server and drops it.
+            ' The server is started only when it goes from off to on, and unchecking closes any
+            ' existing server and drops it. Checked and already running, it keeps running.
             If ischange Then
                 If g_ServerStart Is Nothing Then
                     g_ServerStart = New SntpServer
                 End If
                 g_ServerStart.start()
-            Else
+            ElseIf Not cbSetServer.Checked Then
                 If g_ServerStart Is Nothing Then
                 Else
                     g_ServerStart.CloseServerCommunication()
                     g_ServerStart = Nothing
                 End If
             End If
-            ' The setting goes to Config.xml under g_ResourcesPath, which is created if missing.
+            ' The setting goes to Config.xml under g_ResourcesPath, which is created empty, with
+            ' the /Xml root that SetConfigValue needs, if missing.
             Dim f As String = g_ResourcesPath & "\Config.xml"
             If Not File.Exists(f) Then
-                File.Create((f))
+                File.WriteAllText(f, "<Xml></Xml>")
             End If
             SetConfigValue(f, "IsRunServer", g_IsRunServer)
         Catch ex As Exception
@@ -438,7 +440,7 @@ Public Class SetConfig
                 ' cancelled.
                 Dim f As String = g_ResourcesPath & "\Config.xml"
                 If Not File.Exists(f) Then
-                    File.Create((f))
+                    File.WriteAllText(f, "<Xml></Xml>")
                 End If
                 SetConfigValue(f, "DefaultNtpName", g_DefaulServerName)
                 SetConfigValue(f, "DefaultNtpIP", g_DefaulServerIP)

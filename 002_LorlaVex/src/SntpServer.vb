@@ -108,23 +108,22 @@ Public Class SntpServer
                             End If
                         Catch ex As Exception
                             WriteDebugLog(ex)
-                        Finally
-                            ' EndReceive replaced the endpoint, so the listening endpoint is
-                            ' restored before waiting for the next datagram.
-                            sb.client = _ClientSocket
-                            sb.ipend = _IpEndPoint
-
-                            sb.client.BeginReceive(New AsyncCallback(AddressOf Me.ReceiveCallBack), sb)
                         End Try
                     End If
 
                 Catch ex As Exception
                     WriteDebugLog(ex)
                 Finally
+                    ' EndReceive replaced the endpoint, so the listening endpoint is restored
+                    ' before waiting, once, for the next datagram. After CloseServerCommunication
+                    ' there is no client and nothing to wait on.
                     sb.client = _ClientSocket
                     sb.ipend = _IpEndPoint
 
-                    sb.client.BeginReceive(New AsyncCallback(AddressOf Me.ReceiveCallBack), sb)
+                    Try
+                        If g_IsRunServer And sb.client IsNot Nothing Then sb.client.BeginReceive(New AsyncCallback(AddressOf Me.ReceiveCallBack), sb)
+                    Catch ex As ObjectDisposedException
+                    End Try
                 End Try
             End If
         End If
@@ -249,9 +248,9 @@ Public Class SntpServer
             Else '更新时间正确,分析结果
                 g_status = status.normal
             End If
-            ' Leap indicator 3 or stratum 0 means the upstream source is unsynchronized. The
-            ' reference ID and time are copied only from a valid source.
-            If _sntpstart.LeapIndicator = LeapIndicator.Alarm Or _sntpstart.Stratum = Stratum.Unspecified Then '上层节点不可用
+            ' A failed sync, leap indicator 3 or stratum 0 means the upstream source is
+            ' unsynchronized. The reference ID and time are copied only from a valid source.
+            If Not _sntpstart.BResult Or _sntpstart.LeapIndicator = LeapIndicator.Alarm Or _sntpstart.Stratum = Stratum.Unspecified Then '上层节点不可用
                 g_status = status.fault
             Else
                 g_status = status.normal
