@@ -531,7 +531,7 @@ Public Class MainForm
             End If
 
         Catch ex As Exception
-
+            WriteDebugLog(ex)
         End Try
     End Sub
 

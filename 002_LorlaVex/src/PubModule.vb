@@ -294,6 +294,7 @@ Public Module PubModule
             Try
 
                 run.SetValue(Application.ProductName, Application.StartupPath & "\" & Application.ProductName & ".exe") '设置为开机自起
+                run.Close()
                 Key.Close()
             Catch ex As Exception
                 WriteDebugLog(ex)
@@ -302,6 +303,7 @@ Public Module PubModule
             Try
                 ' DeleteValue throws when the value does not exist; that case is logged here.
                 run.DeleteValue(Application.ProductName) '取消开机自起
+                run.Close()
                 Key.Close()
             Catch ex As Exception
                 WriteDebugLog(ex)
