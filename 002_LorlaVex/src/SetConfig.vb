@@ -183,7 +183,7 @@ Public Class SetConfig
             End If
             If _AutoUpdateTime Then
 
-                ' The checkbox decides, also after an OK that a wrong interval turned back.
+                ' A refused interval below clears g_IsAuto, so each OK takes it from the checkbox.
                 g_IsAuto = cbAuto.Checked
                 If g_IsAuto Then
                     Dim reg As Regex = New Regex("^[0-9]+$")

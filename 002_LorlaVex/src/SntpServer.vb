@@ -120,10 +120,9 @@ Public Class SntpServer
                     sb.client = _ClientSocket
                     sb.ipend = _IpEndPoint
 
-                    Try
-                        If g_IsRunServer And sb.client IsNot Nothing Then sb.client.BeginReceive(New AsyncCallback(AddressOf Me.ReceiveCallBack), sb)
-                    Catch ex As ObjectDisposedException
-                    End Try
+                    If g_IsRunServer And sb.client IsNot Nothing Then
+                        sb.client.BeginReceive(New AsyncCallback(AddressOf Me.ReceiveCallBack), sb)
+                    End If
                 End Try
             End If
         End If
