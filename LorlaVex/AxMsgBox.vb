@@ -49,12 +49,12 @@ Public Class AxMsgBox
         End If
 
         Dim metrics As RegistryKey = Registry.CurrentUser.OpenSubKey("Control Panel\Desktop\WindowMetrics")
-        Dim defaultDPI As Integer = metrics.GetValue("AppliedDPI")
+        Dim appliedDPI As Integer = metrics.GetValue("AppliedDPI")
         metrics.Close()
-        If defaultDPI > 96 Then
+        If appliedDPI > 96 Then
             ' At AppliedDPI 120, (120-96)*0.0104166+1 rounds to 1.25, so zoom grows by about 1/96
             ' per DPI step.
-            Dim zoom As Decimal = Math.Round((defaultDPI - 96) * 0.0104166 + 1#, 2)
+            Dim zoom As Decimal = Math.Round((appliedDPI - 96) * 0.0104166 + 1#, 2)
             Call SetFontSize(Me, zoom)
         End If
     End Sub
@@ -69,11 +69,11 @@ Public Class AxMsgBox
     ''' <summary>
     ''' 移动窗体
     ''' </summary>
-    Private Sub RemindTootip_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
+    Private Sub AxMsgBox_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         ReleaseCapture() '使窗体脱离捕获
         ' Once capture is released, the press is handed to Windows as a caption click, so the
         ' borderless form drags like a title bar.
-        SendMessage(CType(Handle.ToInt64, Integer), WM_NCLBUTTONDOWN, HTCAPTION, 0)
+        SendMessage(Handle.ToInt64, WM_NCLBUTTONDOWN, HTCAPTION, 0)
     End Sub
 
     ''' <summary>

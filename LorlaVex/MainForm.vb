@@ -70,11 +70,11 @@ Public Class MainForm
 
     '定义一个委托，下面的那个函数就是需要委托的方法
     Private Delegate Sub DelSetDateLable()
-    Private WM_COPYDATA = &H4A
+    Private Const WM_COPYDATA As Integer = &H4A
 
     Delegate Sub delUpdateComplete(ByVal result As String, ByVal hostname As String, ByVal timeoffset As String)
 
-    Private Delegate Sub showbwtx(ByVal con As String, ByVal strdt As String)
+    Private Delegate Sub DelShowRemindtip(ByVal con As String, ByVal strdt As String)
 
     Public Sub New()
 
@@ -876,7 +876,7 @@ Public Class MainForm
                     _remind.Add(_str, g_Remind)
                 End If
 
-                Dim rm As New showbwtx(AddressOf ShowRemindtip)
+                Dim rm As New DelShowRemindtip(AddressOf ShowRemindtip)
                 ' The tip window is created through Control.Invoke so that it belongs to the UI
                 ' thread and its message loop; this tick already runs there.
                 Me.Invoke(rm, New Object() {g_Remind.RemindContent, g_Remind.RemindDatetime})
@@ -1138,12 +1138,12 @@ Public Class MainForm
         Dim frm As New RemindTootip(con, strdt)
         frm.IsAutoShow = True
         frm.TopMost = True
-        AddHandler frm.FormClosing, AddressOf frmCloseine
+        AddHandler frm.FormClosing, AddressOf RemindtipClosing
         frm.Show()
     End Sub
 
     '提醒小窗体关闭时，移除已提醒的事件，并停止闪动托盘图标
-    Private Sub frmCloseine(ByVal sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub RemindtipClosing(ByVal sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
         If Not _remind Is Nothing Then
             ' This always takes the entry at index 0, the smallest key, whichever tip was closed.
             ' The icon stops flashing only once the list is empty.

@@ -235,8 +235,8 @@ Public Class NTPData
             IPEndPoint = GetIPEndPoint()
             ' On timeout, Receive throws SocketException, which DataArrival reports as a receive
             ' error.
-            SendSocket.Client.SendTimeout = 5000
-            SendSocket.Client.ReceiveTimeout = 5000
+            SendSocket.Client.SendTimeout = g_TimeOut
+            SendSocket.Client.ReceiveTimeout = g_TimeOut
             SendSocket.Connect(IPEndPoint)
             SendSocket.Send(SendNTPData_Byte, SendNTPData_Byte.Length)
             If _UpdateLocalTime Then
@@ -385,7 +385,7 @@ Public Class NTPData
             ' ms".
             _LocalClockOffset = -DltTime
             Debug.WriteLine(_LocalClockOffset)
-            RaiseEvent SetLocalClockOffset(Format(CType(_LocalClockOffset * 1000, Single), "###0.0").ToString + " ms")
+            RaiseEvent SetLocalClockOffset(Format(CType(_LocalClockOffset * 1000, Single), "###0.0") + " ms")
             If _UpdateLocalTime Then
                 CalLocalTime()
             End If
@@ -526,7 +526,7 @@ Public Class NTPData
     '=========================================================================
     Public Function GetIPEndPoint() As System.Net.IPEndPoint
         ' Only the first resolved address is used; 123 is the NTP port.
-        Dim IPEndPoint As New System.Net.IPEndPoint(IPAddress.Parse(Dns.GetHostAddresses(_HostName)(0).ToString), 123)
+        Dim IPEndPoint As New System.Net.IPEndPoint(Dns.GetHostAddresses(_HostName)(0), 123)
 
         Return IPEndPoint
 

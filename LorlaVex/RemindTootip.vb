@@ -4,7 +4,7 @@ Public Class RemindTootip
 
     Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Private Declare Sub ReleaseCapture Lib "User32" Alias "ReleaseCapture" ()
-    Const WM_NCLBUTTONDOWN As Integer = &HA1S
+    Const WM_NCLBUTTONDOWN As Integer = &HA1
     Const HTCAPTION As Integer = 2
 
     Private _IsAutoShow As Boolean = False
@@ -62,7 +62,7 @@ Public Class RemindTootip
         ' skipped without stopping the walk.
         For Each ctl As Control In c.Controls
             Try
-                ctl.Font = New System.Drawing.Font(ctl.Font.FontFamily, CType(ctl.Font.Size / Convert.ToSingle(s), Single), ctl.Font.Style)
+                ctl.Font = New System.Drawing.Font(ctl.Font.FontFamily, ctl.Font.Size / Convert.ToSingle(s), ctl.Font.Style)
             Catch ex As Exception
             End Try
             SetFontSize(ctl, s)

@@ -20,22 +20,22 @@ Public Class SetConfig
         If MyDPI > 96 And MyDPI < 144 Then
             ' The factor is about DPI/96, rounded to two places. At 120 DPI it is 1.25, so a 9 pt
             ' font becomes 7.2 pt, which is 12 px, the same as 9 pt at 96 DPI.
-            Dim ttmp As Decimal = Math.Round(((MyDPI - 96) * 0.0104166 + 1), 2)
-            SetFontSize(Me, ttmp)
+            Dim sScale As Decimal = Math.Round(((MyDPI - 96) * 0.0104166 + 1), 2)
+            SetFontSize(Me, sScale)
             ' SetFontSize changes only the form's direct children, and descendants with an
             ' inherited font follow them. The TabPage4 labels and rbHander set their own fonts, so
             ' they are scaled explicitly.
-            SetFontSizeSub(Me.TabPage4, ttmp)
-            rbHander.Font = New System.Drawing.Font(rbHander.Font.FontFamily, rbHander.Font.Size / (Convert.ToSingle(ttmp)))
+            SetFontSizeSub(Me.TabPage4, sScale)
+            rbHander.Font = New System.Drawing.Font(rbHander.Font.FontFamily, rbHander.Font.Size / (Convert.ToSingle(sScale)))
         Else
             ' Outside 97–143 DPI, scaling happens only when OSNum contains "XP". Below 96 DPI the
             ' factor is under 1, so fonts grow.
             If Not OSNum.Contains("XP") Then
             Else
-                Dim ttmp As Decimal = Math.Round(((MyDPI - 96) * 0.0104166 + 1), 2)
-                SetFontSize(Me, ttmp)
-                SetFontSizeSub(Me.TabPage4, ttmp)
-                rbHander.Font = New System.Drawing.Font(rbHander.Font.FontFamily, rbHander.Font.Size / (Convert.ToSingle(ttmp)))
+                Dim sScale As Decimal = Math.Round(((MyDPI - 96) * 0.0104166 + 1), 2)
+                SetFontSize(Me, sScale)
+                SetFontSizeSub(Me.TabPage4, sScale)
+                rbHander.Font = New System.Drawing.Font(rbHander.Font.FontFamily, rbHander.Font.Size / (Convert.ToSingle(sScale)))
             End If
         End If
 

@@ -16,7 +16,7 @@ Public Class SntpServer
     Private _TransmitT() As Byte
     'NTP时间从1900-01-01 00:00:00开始
     Public ReadOnly Epoch As DateTime = New DateTime(1900, 1, 1)
-    Public Const TicksPerSecond As Long = CLng(1E+07)
+    Public Const TicksPerSecond As Long = TimeSpan.TicksPerSecond
 
     Private ReadOnly Property serverdata() As Byte()
         Get
@@ -29,8 +29,8 @@ Public Class SntpServer
                     ' (server). Clients therefore treat this server as unsynchronized, and the
                     ' reference ID field carries the state as ASCII text.
                     data(0) = 220
-                    Dim lostData() As Byte = System.Text.Encoding.ASCII.GetBytes("INIT")
-                    Array.Copy(lostData, 0, data, 12, lostData.Length)
+                    Dim initData() As Byte = System.Text.Encoding.ASCII.GetBytes("INIT")
+                    Array.Copy(initData, 0, data, 12, initData.Length)
                 Case status.normal '正常工作状态
                     Dim rnd As New Random
                     ' 28 is binary 00011100: no leap warning, version 3, mode 4.
@@ -151,8 +151,8 @@ Public Class SntpServer
             ' Bits 5-3 of byte 0 hold the NTP version, and only version 3 client requests (mode 3)
             ' get a reply. Example: 0x1B (00011011) is accepted, while 0x23 (version 4) is
             ' ignored.
-            Dim li As Integer = Convert.ToInt16(b.Substring(2, 3), 2)
-            If li = 3 Then
+            Dim version As Integer = Convert.ToInt16(b.Substring(2, 3), 2)
+            If version = 3 Then
                 Dim mode As Integer = Convert.ToInt16(b.Substring(5, 3), 2)
                 If mode = 3 Then
                     ' The client's transmit timestamp is echoed as originate so the client can
