@@ -26,7 +26,7 @@ Public Class MonthCalendar
         metrics.Close()
         Dim versionname As String, subkey As RegistryKey
         If Dpi > 96 And Dpi < 144 Then
-            _d = Math.Round(CDbl((Dpi - 96) * 0.0104166 + 1), 2)
+            _d = Math.Round((Dpi - 96) * 0.0104166 + 1, 2)
             SetFontSize(lblMonth, _d)
             SetFontSize(lblYear, _d)
         Else
@@ -34,7 +34,7 @@ Public Class MonthCalendar
             versionname = subkey.GetValue("ProductName").ToString
             subkey.Close()
             If versionname.Contains("XP") Then
-                _d = Math.Round(CDbl((Dpi - 96) * 0.0104166 + 1), 2)
+                _d = Math.Round((Dpi - 96) * 0.0104166 + 1, 2)
                 SetFontSize(lblMonth, _d)
                 SetFontSize(lblYear, _d)
             End If
@@ -68,8 +68,8 @@ Public Class MonthCalendar
         ClipHeight = DayPic.Size.Height / 6
         ' Every cell box is the size of one full-width space, so one- and two-digit days share a
         ' size.
-        FontWidth = TextRenderer.MeasureText("　".ToString, _font).Width
-        FontHeight = TextRenderer.MeasureText("　".ToString, _font).Height
+        FontWidth = TextRenderer.MeasureText("　", _font).Width
+        FontHeight = TextRenderer.MeasureText("　", _font).Height
         lblMonth.Text = mMonth & "月"
         lblYear.Text = mYear & "年"
         Me.Refresh()
@@ -88,7 +88,7 @@ Public Class MonthCalendar
     ''' <summary>
     ''' The shared arrays are returned, so callers must not write to them.
     ''' </summary>
-    Private Function LeapYear(ByVal Year As Integer) As Integer()
+    Private Function MonthDays(ByVal Year As Integer) As Integer()
         Dim Days As Integer() = DayNumberB
         If DateTime.IsLeapYear(Year) = False Then Days = DayNumberA
         Return Days
@@ -121,7 +121,7 @@ Public Class MonthCalendar
             For x As Integer = 0 To 6
                 Rect = New Rectangle(x * ClipWidth + 3, y * ClipHeight, FontWidth, FontHeight - 1)
                 day = x + y * 7 + 1 - n
-                If day <= LeapYear(mYear)(mMonth - 1) AndAlso day > 0 Then
+                If day <= MonthDays(mYear)(mMonth - 1) AndAlso day > 0 Then
                     Dim isToday As Integer = IIf(day = Now.Day AndAlso mMonth = Now.Month AndAlso mYear = Now.Year, 1, 0)
                     If isToday Then GraphicsObj.DrawRectangle(Pens.White, Rect)
                     If day = xday Then
@@ -146,7 +146,7 @@ Public Class MonthCalendar
         For y2 As Integer = 0 To 6
             For x As Integer = 0 To 6
                 ' These are the same boxes as DrawDay, with edges excluded.
-                If (mouseX > 3 + x * ClipWidth AndAlso mouseY > y2 * ClipHeight AndAlso mouseX < 3 + x * ClipWidth + FontWidth AndAlso mouseY < y2 * ClipHeight + FontHeight) AndAlso (y2 * 7 + x - n + 1 <= LeapYear(mYear)(mMonth - 1) AndAlso y2 * 7 + x - n + 1 > 0) Then '使星期几不能小于1号和大于最后一天
+                If (mouseX > 3 + x * ClipWidth AndAlso mouseY > y2 * ClipHeight AndAlso mouseX < 3 + x * ClipWidth + FontWidth AndAlso mouseY < y2 * ClipHeight + FontHeight) AndAlso (y2 * 7 + x - n + 1 <= MonthDays(mYear)(mMonth - 1) AndAlso y2 * 7 + x - n + 1 > 0) Then '使星期几不能小于1号和大于最后一天
                     DayPic.Focus()
                     mDay = y2 * 7 + x - n + 1
                 End If
@@ -179,8 +179,8 @@ Public Class MonthCalendar
             End If
         End If
         ' The day is clamped to the new month's length, e.g. 31 March becomes 28 February in 2011.
-        If mDay > LeapYear(mYear)(mMonth - 1) Then
-            mDay = LeapYear(mYear)(mMonth - 1)
+        If mDay > MonthDays(mYear)(mMonth - 1) Then
+            mDay = MonthDays(mYear)(mMonth - 1)
         End If
         DayPic.Invalidate()
         ' The event fires before the labels change, so handlers see the new Year and Month but the
@@ -194,8 +194,8 @@ Public Class MonthCalendar
         Dim today As DateTime = DateTime.Now
         mYear = today.Year
         mMonth = today.Month
-        If mDay > LeapYear(mYear)(mMonth - 1) Then
-            mDay = LeapYear(mYear)(mMonth - 1)
+        If mDay > MonthDays(mYear)(mMonth - 1) Then
+            mDay = MonthDays(mYear)(mMonth - 1)
         End If
         mDay = today.Day
         DayPic.Invalidate()
@@ -215,8 +215,8 @@ Public Class MonthCalendar
                     mYear = 1980
                 End If
             End If
-            If mDay > LeapYear(mYear)(mMonth - 1) Then
-                mDay = LeapYear(mYear)(mMonth - 1)
+            If mDay > MonthDays(mYear)(mMonth - 1) Then
+                mDay = MonthDays(mYear)(mMonth - 1)
             End If
             DayPic.Invalidate()
             RaiseEvent DayMouseClick()
@@ -234,8 +234,8 @@ Public Class MonthCalendar
             Dim sdate As DateTime = value
             mYear = sdate.Year
             mMonth = sdate.Month
-            If mDay > LeapYear(mYear)(mMonth - 1) Then
-                mDay = LeapYear(mYear)(mMonth - 1)
+            If mDay > MonthDays(mYear)(mMonth - 1) Then
+                mDay = MonthDays(mYear)(mMonth - 1)
             End If
             mDay = sdate.Day
             DayPic.Invalidate()
@@ -253,7 +253,7 @@ Public Class MonthCalendar
         For i As Integer = 0 To 6
             ' The header columns reuse the day-cell sizes so weekdays line up over the grid.
             Rect = New Rectangle(3 + i * ClipWidth, 3, FontWidth, FontHeight + 1)
-            TextRenderer.DrawText(e.Graphics, Week(i).ToString, Font, Rect, Color.FromArgb(205, 203, 203), Color.FromArgb(58, 54, 55))
+            TextRenderer.DrawText(e.Graphics, Week(i), Font, Rect, Color.FromArgb(205, 203, 203), Color.FromArgb(58, 54, 55))
         Next
         Font.Dispose()
     End Sub
